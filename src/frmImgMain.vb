@@ -8,6 +8,8 @@ Public Class frmImgMain
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        treSource.PathSeparator = Path.DirectorySeparatorChar
+        treDestination.PathSeparator = Path.DirectorySeparatorChar
 
     End Sub
 
