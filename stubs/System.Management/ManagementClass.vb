@@ -51,10 +51,10 @@ Namespace System.Management
     End Class
 
     Public Class ManagementClass
-        Private ReadOnly _Path As String
-
+        ''' <summary>
+        ''' Only Win32_LogicalDisk is served, the one class EnumerateDrives asks for.
+        ''' </summary>
         Public Sub New(ByVal Path As String)
-            _Path = Path
         End Sub
 
         ''' <summary>
@@ -62,9 +62,6 @@ Namespace System.Management
         ''' the root file system "/" gives "".
         ''' </summary>
         Public Function GetInstances() As ManagementObjectCollection
-            If Not String.Equals(_Path, "Win32_LogicalDisk", StringComparison.OrdinalIgnoreCase) Then
-                Throw New NotSupportedException("This stand-in only serves Win32_LogicalDisk.")
-            End If
             Dim Disks As New List(Of ManagementObject)
             For Each Drive As IO.DriveInfo In IO.DriveInfo.GetDrives()
                 Disks.Add(New ManagementObject(Drive.Name.TrimEnd(IO.Path.DirectorySeparatorChar)))

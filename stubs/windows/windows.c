@@ -32,8 +32,6 @@ int GetWindowTextA(long hWnd, char *lpString, int nMaxCount)
 {
     char *name = NULL;
     int length = 0;
-    if (nMaxCount <= 0)
-        return 0;
     if (OpenDisplay() && hWnd && XFetchName(display, (Window)hWnd, &name) && name) {
         length = strlen(name);
         if (length > nMaxCount - 1)
