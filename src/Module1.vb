@@ -4,29 +4,29 @@ Imports System.Text
 Module Module1
 
     <DllImport("user32", EntryPoint:="GetForegroundWindow", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
-Private Function GetForegroundWindow() As Long
+Private Function GetForegroundWindow() As IntPtr
 
     End Function
 
     <DllImport("user32", EntryPoint:="GetWindowTextA", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Private Function GetWindowText(ByVal hWnd As Long, ByVal lpString As StringBuilder, ByVal nMaxCount As Integer) As Integer
+    Private Function GetWindowText(ByVal hWnd As IntPtr, ByVal lpString As StringBuilder, ByVal nMaxCount As Integer) As Integer
 
     End Function
 
     <DllImport("kernel32", EntryPoint:="WriteConsoleA", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Public Function WriteConsole(ByVal hConsoleOutput As Long, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpBuffer As String, _
+    Public Function WriteConsole(ByVal hConsoleOutput As IntPtr, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpBuffer As String, _
       ByVal nNumberOfCharsToWrite As Integer, ByRef lpNumberOfCharsWritten As Integer, _
       ByVal lpReserved As IntPtr) As Boolean
 
     End Function
 
 
-    Const STD_OUTPUT_HANDLE As Long = -11 '  standard output handle .
+    Const STD_OUTPUT_HANDLE As Integer = -11 '  standard output handle .
     Const INVALID_HANDLE_VALUE As Long = -1 ' Win32 Value.
-    Private hConsoleOut As Long
+    Private hConsoleOut As IntPtr
 
     <DllImport("kernel32", EntryPoint:="GetStdHandle", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
-    Private Function GetStdHandle(ByVal nStdHandle As Long) As Long
+    Private Function GetStdHandle(ByVal nStdHandle As Integer) As IntPtr
 
     End Function
 
@@ -37,7 +37,7 @@ Private Function GetForegroundWindow() As Long
     Sub Main(ByVal Args() As String)
         Dim cmdLength As Integer
         Dim lblnCommandPrompt As Boolean
-        Dim hWinCons As Long
+        Dim hWinCons As IntPtr
         Dim lintCharsWritten As Integer
         Dim ImgCon As New imageConverter
 
@@ -128,7 +128,7 @@ Private Function GetForegroundWindow() As Long
     ''' Returns True only when the foreground window's title is exactly "Command Prompt". Any other
     ''' title means window mode.
     ''' </summary>
-    Private Function SilentMode(ByRef Hwnd As Long) As Boolean
+    Private Function SilentMode(ByRef Hwnd As IntPtr) As Boolean
         Dim WindowBuffer As New StringBuilder(255)
 
         Hwnd = GetForegroundWindow

@@ -44,7 +44,7 @@ int GetWindowTextA(long hWnd, char *lpString, int nMaxCount)
 }
 
 /* STD_INPUT_HANDLE (-10), STD_OUTPUT_HANDLE (-11) and STD_ERROR_HANDLE (-12) are descriptors 0 to 2. */
-long GetStdHandle(long nStdHandle)
+long GetStdHandle(int nStdHandle)
 {
     return (nStdHandle <= -10 && nStdHandle >= -12) ? -10 - nStdHandle : -1;
 }
