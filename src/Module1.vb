@@ -38,7 +38,6 @@ Private Function GetForegroundWindow() As IntPtr
         Dim cmdLength As Integer
         Dim lblnCommandPrompt As Boolean
         Dim hWinCons As IntPtr
-        Dim lintCharsWritten As Integer
         Dim ImgCon As New imageConverter
 
         ' This reads whichever window is in the foreground, so it runs before any form of this
@@ -60,11 +59,6 @@ Private Function GetForegroundWindow() As IntPtr
             If hConsoleOut = INVALID_HANDLE_VALUE Then
                 MsgBox("Unable to get STDOUT")
             End If
-
-            ' write text to CLI
-            Dim lblnSuccessfulWrite As Boolean
-            lblnSuccessfulWrite = WriteConsole(hConsoleOut, "Test", "Test".Length, lintCharsWritten, Nothing)
-            MsgBox(lblnSuccessfulWrite.ToString)
 
             Console.WriteLine("ImgConverter Version 1.1")
             Console.WriteLine("Developed by SELLEREX")

@@ -10,7 +10,7 @@ Public Class ConsoleTests
         Dim Input As String = NewPicture(Folder, "a.png")
         Dim Messages As List(Of String) = Nothing
         Dim Printed As String = RunInCommandPrompt(New String() {"-i", Input, "-o", Folder & "/x.png", "-?"}, Messages)
-        Assert.Equal(New String() {"True"}, Messages.ToArray())
+        Assert.Empty(Messages)
         Assert.StartsWith("ImgConverter Version 1.1" & vbLf & "Developed by SELLEREX" & vbLf & "Copyright 2005 - All Rights Reserved" & vbLf & "For Support Contact support@sellerex.example" & vbLf & vbLf & "Options for ImgConverter:" & vbLf & "-i input file (REQUIRED)", Printed)
         Assert.EndsWith("-? Display Help" & vbLf, Printed)
         Assert.Equal(New String() {Input}, Directory.GetFiles(Folder))
