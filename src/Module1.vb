@@ -93,12 +93,22 @@ Private Function GetForegroundWindow() As IntPtr
                     Exit Sub
                 End If
                 ' The -w and -h flags override the 640 by 480 defaults. The following argument is
-                ' converted with CType.
+                ' converted with CType; a missing or invalid value ends the run.
                 If Not Array.IndexOf(Args, "-w") = -1 Then
-                    ImgCon.Width = CType(Args(Array.IndexOf(Args, "-w") + 1), Integer)
+                    Try
+                        ImgCon.Width = CType(Args(Array.IndexOf(Args, "-w") + 1), Integer)
+                    Catch ex As Exception
+                        Console.WriteLine("Invalid Width")
+                        Exit Sub
+                    End Try
                 End If
                 If Not Array.IndexOf(Args, "-h") = -1 Then
-                    ImgCon.Height = CType(Args(Array.IndexOf(Args, "-h") + 1), Integer)
+                    Try
+                        ImgCon.Height = CType(Args(Array.IndexOf(Args, "-h") + 1), Integer)
+                    Catch ex As Exception
+                        Console.WriteLine("Invalid Height")
+                        Exit Sub
+                    End Try
                 End If
                 ' The return value is ignored because ConvertImage prints its own errors.
                 ImgCon.ConvertImage()

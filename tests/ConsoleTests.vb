@@ -33,6 +33,8 @@ Public Class ConsoleTests
     <InlineData("-i {in}", "*Error:Input format must be in form ImageConverter.exe -i Input_File -o Output_File")>
     <InlineData("-o {dir}/x.png -i", "Invalid Input Path")>
     <InlineData("-i {in} -o", "Invalid Output Path")>
+    <InlineData("-i {in} -o {dir}/x.png -w", "Invalid Width")>
+    <InlineData("-i {in} -o {dir}/x.png -h 1x", "Invalid Height")>
     <InlineData("-i {dir}/none.png -o {dir}/x.png", "*Error:Invalid Input File {dir}/none.png")>
     <InlineData("-i {dir}/notes.txt -o {dir}/x.png", "*Error:Invalid Output File {dir}/x.png")>
     <InlineData("-i {in} -o {dir}/none/x.png", "*Error:Invalid Output File {dir}/none/x.png")>
