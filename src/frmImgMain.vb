@@ -449,9 +449,15 @@ Public Class frmImgMain
                 Exit Sub
             Else
                 ' Convert.ToInt32 raises FormatException for text that is not a number and
-                ' OverflowException beyond the Int32 range. Zero and negative values pass this
-                ' check.
-                imgTemp.Width = Convert.ToInt32(txtWidth.Text)
+                ' OverflowException beyond the Int32 range; both are shown as a resolution error.
+                ' Zero and negative values pass this check.
+                Try
+                    imgTemp.Width = Convert.ToInt32(txtWidth.Text)
+                Catch oExp As Exception
+                    WriteToLog("Resolution width is not a valid number.")
+                    MessageBox.Show("Resolution width is not a valid number.", "Resolution Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End Try
             End If
 
             If txtHeight.Text.Length = 0 Then
@@ -459,7 +465,13 @@ Public Class frmImgMain
                 MessageBox.Show("Resolution height cannot be blank.", "Resolution Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             Else
-                imgTemp.Height = Convert.ToInt32(txtHeight.Text)
+                Try
+                    imgTemp.Height = Convert.ToInt32(txtHeight.Text)
+                Catch oExp As Exception
+                    WriteToLog("Resolution height is not a valid number.")
+                    MessageBox.Show("Resolution height is not a valid number.", "Resolution Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End Try
             End If
 
 

@@ -133,6 +133,8 @@ Public Class WindowTests
             Tuple.Create(Of Action, String, String)(Sub() Main.treDestination.SelectedNode = Folder.Nodes(0), "A file cannot be selected as the destination path.  Please select a folder.", "A file was selected as the destination path."),
             Tuple.Create(Of Action, String, String)(Sub() Main.txtWidth.Text = "", "Resolution width cannot be blank.", "Resolution width is blank."),
             Tuple.Create(Of Action, String, String)(Sub() Main.txtHeight.Text = "", "Resolution height cannot be blank.", "Resolution height cannot be blank."),
+            Tuple.Create(Of Action, String, String)(Sub() Main.txtWidth.Text = "1.5", "Resolution width is not a valid number.", "Resolution width is not a valid number."),
+            Tuple.Create(Of Action, String, String)(Sub() Main.txtHeight.Text = "99999999999", "Resolution height is not a valid number.", "Resolution height is not a valid number."),
             Tuple.Create(Of Action, String, String)(Sub() Main.cobFileType.Text = "", "File Type cannot be blank.", "File type is blank.")}
         For Each Wrong In Cases
             Main.treSource.SelectedNode = Picture
