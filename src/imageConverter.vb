@@ -107,7 +107,7 @@ Public Class imageConverter
             ' The output name's own extension is replaced by FileFormat, so "out.png" with BMP
             ' becomes "out.bmp".
             If Not Path.GetFileName(_Output) = "" Then
-                lstrPathOut = lstrPathOut & Path.DirectorySeparatorChar & Path.GetFileName(_Output).Substring(0, Path.GetFileName(_Output).LastIndexOf(".")) & "." & _FileFormat.ToString.ToLower()
+                lstrPathOut = lstrPathOut & Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(_Output) & "." & _FileFormat.ToString.ToLower()
             Else
                 ' An output ending in a folder separator reuses the input's base name.
                 lstrPathOut = lstrPathOut & Path.DirectorySeparatorChar & Path.GetFileName(_Input).Substring(0, Path.GetFileName(_Input).LastIndexOf(".")) & "." & _FileFormat.ToString.ToLower()

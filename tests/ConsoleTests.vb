@@ -66,6 +66,9 @@ Public Class ConsoleTests
         Using Picture As Image = Image.FromFile(Path.Combine(Folder, "b.tiff"))
             Assert.Equal(New Size(640, 480), Picture.Size)
         End Using
+        Converter.Output = "c"
+        Converter.ConvertImage()
+        Assert.True(File.Exists(Path.Combine(Folder, "c.tiff")))
     End Sub
 
 End Class
