@@ -127,6 +127,7 @@ Public Class imageConverter
                 ' before the output is written.
                 bmpImg.Dispose()
                 ActionBMP.Save(lstrPathOut, GetImageFormat(_FileFormat))
+                ActionBMP.Dispose()
 
 
             Catch ex As Exception
@@ -169,6 +170,7 @@ Public Class imageConverter
 
         lintWidth = bmpImg.Width
         lintHeight = bmpImg.Height
+        bmpImg.Dispose()
     End Sub
     ''' <summary>
     ''' JPG and JPEG both map to Jpeg. Only the written extension differs.
