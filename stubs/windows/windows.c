@@ -1,9 +1,8 @@
-/* Stand-in for the four Windows calls that Module1 makes (user32: GetForegroundWindow,
- * GetWindowTextA; kernel32: GetStdHandle, WriteConsoleA). Windows is the host the program
- * expects; here the focused X window plays the foreground window and file descriptors play
- * the console handles. src/App.config maps "user32" and "kernel32" to this library. */
+/* Stand-in for the three Windows calls that Module1 makes (user32: GetForegroundWindow,
+ * GetWindowTextA; kernel32: GetStdHandle). Windows is the host the program expects; here
+ * the focused X window plays the foreground window and file descriptors play the console
+ * handles. src/App.config maps "user32" and "kernel32" to this library. */
 #include <string.h>
-#include <unistd.h>
 #include <X11/Xlib.h>
 
 static Display *display;
@@ -47,13 +46,4 @@ int GetWindowTextA(long hWnd, char *lpString, int nMaxCount)
 long GetStdHandle(int nStdHandle)
 {
     return (nStdHandle <= -10 && nStdHandle >= -12) ? -10 - nStdHandle : -1;
-}
-
-int WriteConsoleA(long hConsoleOutput, const char *lpBuffer, int nNumberOfCharsToWrite,
-                  int *lpNumberOfCharsWritten, void *lpReserved)
-{
-    ssize_t written = write((int)hConsoleOutput, lpBuffer, nNumberOfCharsToWrite);
-    if (lpNumberOfCharsWritten)
-        *lpNumberOfCharsWritten = written < 0 ? 0 : (int)written;
-    return written == nNumberOfCharsToWrite;
 }
