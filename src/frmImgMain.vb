@@ -381,16 +381,16 @@ Public Class frmImgMain
         End If
 
         'Make sure that the destination does not equal a file.
-        If imgTemp.CheckValidFile(treDestination.SelectedNode.FullPath.ToString) = True Then
+        If imgTemp.CheckValidFile(treDestination.SelectedNode.FullPath) = True Then
             WriteToLog("A file was selected as the destination path.")
             MessageBox.Show("A file cannot be selected as the destination path.  Please select a folder.", "Destination Folder Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
         'Call checkvalidfile() to insure that a file is being passed as input.
-        If imgTemp.CheckValidFile(treSource.SelectedNode.FullPath.ToString) = True Then
+        If imgTemp.CheckValidFile(treSource.SelectedNode.FullPath) = True Then
 
-            imgTemp.Input = treSource.SelectedNode.FullPath.ToString
+            imgTemp.Input = treSource.SelectedNode.FullPath
 
         Else
 
@@ -401,11 +401,11 @@ Public Class frmImgMain
         End If
 
         'Call CheckValidPath() to insure that a path is bein passed as output.
-        If imgTemp.CheckValidPath(treDestination.SelectedNode.FullPath.ToString & "\") = True Then
+        If imgTemp.CheckValidPath(treDestination.SelectedNode.FullPath & "\") = True Then
 
             ' The trailing backslash is appended here just as it was for the check above, so
             ' Output always names a folder and ends in "\".
-            imgTemp.Output = treDestination.SelectedNode.FullPath.ToString & "\"
+            imgTemp.Output = treDestination.SelectedNode.FullPath & "\"
 
         Else
 
@@ -491,7 +491,7 @@ Public Class frmImgMain
         'Call convert.image in the converter class
         '***************************************************
 
-        imgTemp.FileFormat = CInt(System.Enum.Parse(GetType(imageConverter.GraphicFormats), cobFileType.Text))
+        imgTemp.FileFormat = System.Enum.Parse(GetType(imageConverter.GraphicFormats), cobFileType.Text)
 
         imgTemp.ConvertImage()
 
