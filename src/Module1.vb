@@ -35,7 +35,7 @@ Private Function GetForegroundWindow() As IntPtr
     ''' the splash and then the main window.
     ''' </summary>
     Sub Main(ByVal Args() As String)
-        Dim cmdLength As Integer
+        Dim cmdUpperBound As Integer
         Dim lblnCommandPrompt As Boolean
         Dim hWinCons As IntPtr
         Dim ImgCon As New imageConverter
@@ -46,7 +46,7 @@ Private Function GetForegroundWindow() As IntPtr
 
         ' This is the upper bound, so an empty argument list gives -1. Each flag's value index
         ' must not exceed it.
-        cmdLength = Args.GetUpperBound(0)
+        cmdUpperBound = Args.GetUpperBound(0)
         ' The -s flag outside a Command Prompt only shows a message and exits.
         If Not Array.IndexOf(Args, "-s") = -1 And Not lblnCommandPrompt Then
             MsgBox("Right Click Menu Mode!")
@@ -80,13 +80,13 @@ Private Function GetForegroundWindow() As IntPtr
             ' Both -i and -o are required. Each flag's value is the argument that follows it.
             If Not Array.IndexOf(Args, "-o") = -1 And Not Array.IndexOf(Args, "-i") = -1 Then
                 ' A flag in last position has no value and ends the run.
-                If Array.IndexOf(Args, "-i") + 1 <= cmdLength Then
+                If Array.IndexOf(Args, "-i") + 1 <= cmdUpperBound Then
                     ImgCon.Input = Args(Array.IndexOf(Args, "-i") + 1)
                 Else
                     Console.WriteLine("Invalid Input Path")
                     Exit Sub
                 End If
-                If Array.IndexOf(Args, "-o") + 1 <= cmdLength Then
+                If Array.IndexOf(Args, "-o") + 1 <= cmdUpperBound Then
                     ImgCon.Output = Args(Array.IndexOf(Args, "-o") + 1)
                 Else
                     Console.WriteLine("Invalid Output Path")

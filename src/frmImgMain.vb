@@ -593,8 +593,8 @@ Public Class frmImgMain
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
 
         'Show the about form.
-        Dim temp As New frmAbout
-        temp.ShowDialog()
+        Dim frmAbout As New frmAbout
+        frmAbout.ShowDialog()
 
     End Sub
 #End Region
